@@ -25,9 +25,9 @@ Partial Public Class FrmMain
                 Me.Update()
                 _pptConv = New PowerPointConverter()
                 Dim ext As String = Path.GetExtension(openFilDlg.FileName)
-                ' The comparison is case-sensitive, so only a lower-case ".xps" extension
-                ' takes the XPS path; every other file goes to the PowerPoint opener.
-                If ext = ".xps" Then
+                ' The comparison ignores case, so an ".xps" extension in any case takes the
+                ' XPS path; every other file goes to the PowerPoint opener.
+                If LCase(ext) = ".xps" Then
                     _pptConv.OpenXPSDocument(openFilDlg.FileName)
                 Else
                     _pptConv.OpenPowerPointFile(openFilDlg.FileName)
