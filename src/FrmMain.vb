@@ -41,6 +41,7 @@ Partial Public Class FrmMain
                 lblStatus.Text = String.Format("ERROR: {0}", ex.Message)
             End Try
         End If
+        openFilDlg.Dispose()
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As EventArgs)
